@@ -320,7 +320,8 @@ Public Class d2sfdc
     End Sub
 
     Private Sub nagScreen()
-
+        If MsgBox(Label1.Text & vbCrLf & Label2.Text & vbCrLf & Label3.Text & vbCrLf & vbCrLf & Label4.Text, _
+            MsgBoxStyle.YesNo, "Doc2Salesforce") = MsgBoxResult.Yes Then ShowDTPage()
     End Sub
 
     Private Sub UiButtonProxy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UiButtonProxy.Click
