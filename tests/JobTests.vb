@@ -143,11 +143,9 @@ Public Class JobTests
     <Fact>
     Public Sub J7_DroppedFilesUploadIntoFolder_NotOnRoot_NotWithoutCreateRight()
         Dim main As d2sfdc = LoggedIn()
-        Dim folderID As String = NewFolder("Upload folder")
-        main.UiButtonRefresh.PerformClick()
+        Dim folder As Node = OnScreen(main, NewFolder("Upload folder"))
         Dim file As String = Path.GetTempFileName()
         IO.File.WriteAllBytes(file, {1, 2, 3})
-        Dim folder As Node = main.TreeViewDocuments.GetNodeByKey(folderID)
         Drop(folder, {file, Path.GetTempPath()})
         Assert.Equal(1, CType(folder, TreeNode).Nodes.Count)
         Dim uploaded As Node = folder.Nodes(0)
@@ -182,15 +180,13 @@ Public Class JobTests
     <Fact>
     Public Sub J9_RenameAskedYesRenamesOnServer_NoPutsOldNameBack()
         Dim main As d2sfdc = LoggedIn()
-        Dim folderID As String = NewFolder("Old name")
-        main.UiButtonRefresh.PerformClick()
-        Dim folder As Node = main.TreeViewDocuments.GetNodeByKey(folderID)
+        Dim folder As Node = OnScreen(main, NewFolder("Old name"))
         Mouse(folder, "OnMouseDown", MouseButtons.Right, "Rename")
         Using New Answers("Yes")
             Raise(main.TreeViewDocuments, "OnAfterLabelEdit", New NodeLabelEditEventArgs(folder, "New name"))
         End Using
         Dim names As New DataSet
-        SOQL2DataSet(names, "SELECT Id, Name FROM Folder WHERE Id = '" & folderID & "'")
+        SOQL2DataSet(names, "SELECT Id, Name FROM Folder WHERE Id = '" & folder.Key & "'")
         Assert.Equal("New name", names.Tables("Folder").Rows(0)("Name"))
         Mouse(folder, "OnMouseDown", MouseButtons.Right, "Rename")
         Using New Answers("No")
@@ -200,10 +196,16 @@ Public Class JobTests
         main.Close()
     End Sub
 
-    Private Function DocumentOnScreen(ByVal main As d2sfdc, ByVal name As String, ByVal body As String) As Node
-        Dim documentID As String = NewDocument(NewFolder("Folder of " & name), name, body)
+    ''' <summary>
+    ''' The record's node once the user has refreshed the tree.
+    ''' </summary>
+    Private Function OnScreen(ByVal main As d2sfdc, ByVal id As String) As Node
         main.UiButtonRefresh.PerformClick()
-        Return main.TreeViewDocuments.GetNodeByKey(documentID)
+        Return main.TreeViewDocuments.GetNodeByKey(id)
+    End Function
+
+    Private Function DocumentOnScreen(ByVal main As d2sfdc, ByVal name As String, ByVal body As String) As Node
+        Return OnScreen(main, NewDocument(NewFolder("Folder of " & name), name, body))
     End Function
 
     <Fact>
