@@ -262,6 +262,7 @@ Public Class d2sfdc
             loginSound()
         Else
             MsgBox("Error in login", 48, "Doc2Salesforce")
+            UiGroupBoxSearch.Enabled = False
             UiStatusBar1.Panels.Item("Status").Text = "Not Logged In"
         End If
 

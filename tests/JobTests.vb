@@ -64,6 +64,8 @@ Public Class JobTests
         Assert.True(main.UiGroupBoxSearch.Enabled)
         Assert.True(globalNewDocument And globalNewFolder And globalEditFolder)
         Assert.Equal("Salesforce Documents", main.TreeViewDocuments.Nodes(0).Text)
+        LogIn(main, "wrong", "OK")
+        Assert.False(main.UiGroupBoxSearch.Enabled)
         main.Close()
     End Sub
 
