@@ -197,10 +197,10 @@ Public Class d2sfdc
         objectID = objectID.Substring(0, 15)
 
         Dim instanceURL As String
-        ' Keeps the scheme and host of the API endpoint by cutting just before "/service", as in
-        ' ".../services/Soap/...". If the URL has no "/service", IndexOf returns -1 and Substring
+        ' Keeps the scheme and host of the API endpoint by cutting just before "/services/", as in
+        ' ".../services/Soap/...". If the URL has no "/services/", IndexOf returns -1 and Substring
         ' throws.
-        instanceURL = globalSForce.Url.Substring(0, globalSForce.Url.IndexOf("/service"))
+        instanceURL = globalSForce.Url.Substring(0, globalSForce.Url.IndexOf("/services/"))
 
         Dim launchURL As String
         ' frontdoor.jsp signs the browser in with this API session id and then redirects to
@@ -217,7 +217,7 @@ Public Class d2sfdc
         objectID = objectID.Substring(0, 15)
 
         Dim instanceURL As String
-        instanceURL = globalSForce.Url.Substring(0, globalSForce.Url.IndexOf("/service"))
+        instanceURL = globalSForce.Url.Substring(0, globalSForce.Url.IndexOf("/services/"))
         ' The inner return address is already percent-encoded. After UrlEncode below, "%2F"
         ' becomes "%252F", so once frontdoor.jsp decodes the outer layer, the edit page still gets
         ' its own retURL encoded once and "&id=" stays inside retURL.
@@ -602,7 +602,8 @@ Public Class d2sfdc
                 Dim vals(0) As String
                 ids(0) = oNode.Key
                 vals(0) = oNode.Text
-                oSForce.UpdateObjectsFromIDs("Folder", ids, fields, vals, Nothing)
+                ' A rename that the server refuses puts the old name back, as No does.
+                If Not oSForce.UpdateObjectsFromIDs("Folder", ids, fields, vals, Nothing) Then TreeViewDocuments.GetNodeByKey(oNode.Key).Text = globalOldFolderName
 
             Else
                 ' No and Cancel both restore the old name.

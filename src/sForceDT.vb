@@ -89,20 +89,26 @@ Public Class sForceDT
         End Try
     End Function
 
-    ' Field values go as elements in the sobject namespace; an empty value is left out.
+    ' Field values go as elements in the sobject namespace; an empty value is left out, and on an
+    ' update it is named in fieldsToNull, so the field is cleared.
     Private Function newSObject(ByVal type As String, ByVal id As String, ByVal fields() As String, ByVal values() As String) As Sforce30.sObject
         Dim doc As New XmlDocument
         Dim so As New Sforce30.sObject
         Dim elements As New List(Of XmlElement)
+        Dim nulls As New List(Of String)
         so.type = type
         so.Id = id
         For i As Integer = 0 To fields.Length - 1
-            If values(i) Is Nothing OrElse values(i).Length = 0 Then Continue For
+            If values(i) Is Nothing OrElse values(i).Length = 0 Then
+                If id IsNot Nothing Then nulls.Add(fields(i))
+                Continue For
+            End If
             Dim el As XmlElement = doc.CreateElement(fields(i), sObjectNS)
             el.InnerText = values(i)
             elements.Add(el)
         Next
         so.Any = elements.ToArray
+        so.fieldsToNull = nulls.ToArray
         Return so
     End Function
 End Class

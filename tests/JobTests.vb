@@ -195,6 +195,11 @@ Public Class JobTests
             Raise(main.TreeViewDocuments, "OnAfterLabelEdit", New NodeLabelEditEventArgs(folder, "Other name"))
         End Using
         Assert.Equal("New name", folder.Text)
+        Mouse(folder, "OnMouseDown", MouseButtons.Right, "Rename")
+        Using New Answers("Yes")
+            Raise(main.TreeViewDocuments, "OnAfterLabelEdit", New NodeLabelEditEventArgs(folder, ""))
+        End Using
+        Assert.Equal("New name", folder.Text)
         main.Close()
     End Sub
 
@@ -218,6 +223,9 @@ Public Class JobTests
         Dim url As String = org.NextUrl()
         Assert.Contains("/secur/frontdoor.jsp?sid=", url)
         Assert.Contains("viewed.txt", Org.Browse(url))
+        globalSForce.Url = globalSForce.Url.Replace("localhost", "servicehost")
+        Mouse(document, "OnMouseDoubleClick", MouseButtons.Left)
+        Assert.StartsWith("http://servicehost:", org.NextUrl())
         main.Close()
     End Sub
 
