@@ -273,8 +273,14 @@ Public Class d2sfdc
         ' FindDocs adds a new root node without clearing the tree, so callers clear
         ' TreeViewDocuments.Nodes first or the tree gets a second root.
         globalDocDataSet.Reset()
-        SOQL2DataSet(globalDocDataSet, "SELECT id, isreadonly, accesstype,name FROM folder WHERE type = 'Document'")
-        SOQL2DataSet(globalDocDataSet, "Select Id, authorid,name,type,description,folderid,bodylength from document")
+        Try
+            SOQL2DataSet(globalDocDataSet, "SELECT id, isreadonly, accesstype,name FROM folder WHERE type = 'Document'")
+            SOQL2DataSet(globalDocDataSet, "Select Id, authorid,name,type,description,folderid,bodylength from document")
+        Catch ex As Exception
+            ' An expired session or a lost connection leaves the tree empty; a new login fills it.
+            MsgBox("Error reading documents", 64, "Doc2Salesforce")
+            Exit Sub
+        End Try
 
         Dim root As PureComponents.TreeView.Node = TreeViewDocuments.Nodes.Add("Salesforce Documents")
         ' Key "0" lets folderCreate find the root again with GetNodeByKey after a rebuild.

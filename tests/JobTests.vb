@@ -133,12 +133,17 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_RefreshRebuildsTreeFromServer()
+    Public Sub J6_RefreshRebuildsTreeFromServer_ExpiredSessionSaysSo()
         Dim main As d2sfdc = LoggedIn()
         Dim documentID As String = NewDocument(NewFolder("Refresh folder"), "new.txt", "")
         Assert.Null(main.TreeViewDocuments.GetNodeByKey(documentID))
         main.UiButtonRefresh.PerformClick()
         Assert.Equal("new.txt", main.TreeViewDocuments.GetNodeByKey(documentID).Text)
+        globalSForce.SessionHeaderValue.sessionId = "expired"
+        Using New Answers("OK")
+            main.UiButtonRefresh.PerformClick()
+        End Using
+        Assert.Equal("Error reading documents", Answers.Said.Last)
         main.Close()
     End Sub
 
