@@ -1,5 +1,5 @@
 ''' <summary>
-''' Network settings: the proxy that s2sfdc_Load sets up at the next start, and the API endpoint
+''' Network settings: the proxy that d2sfdc_Load sets up at the next start, and the API endpoint
 ''' that the next login uses.
 ''' </summary>
 Public Class ProxySetting
@@ -27,7 +27,7 @@ Public Class ProxySetting
         SaveSetting("Doc2Salesforce", "Globals", "UseProxy", globalUseProxy.ToString)
         SaveSetting("Doc2Salesforce", "Globals", "ProxyServer", globalProxyServer)
         SaveSetting("Doc2Salesforce", "Globals", "ProxyPort", globalProxyPort.ToString)
-        ' s2sfdc_Load decrypts these three with the same key.
+        ' d2sfdc_Load decrypts these three with the same key.
         SaveSetting("Doc2Salesforce", "Globals", "ProxyUserName", encryptionObjec.EncryptToBase64String(globalProxyUserName, "AlvoRix", ""))
         SaveSetting("Doc2Salesforce", "Globals", "ProxyPassword", encryptionObjec.EncryptToBase64String(globalProxyPassword, "AlvoRix", ""))
         SaveSetting("Doc2Salesforce", "Globals", "ProxyDomain", encryptionObjec.EncryptToBase64String(globalProxyDomain, "AlvoRix", ""))

@@ -4,7 +4,7 @@
 Public Class agreement
 
     Private Sub UiButtonAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UiButtonAccept.Click
-        ' Read by s2sfdc_Load, which shows this form only while the value is "No".
+        ' Read by d2sfdc_Load, which shows this form only while the value is "No".
         SaveSetting("Doc2Salesforce", "AlvoRixAgreement", "Accept", "Yes")
         Me.Close()
     End Sub

@@ -97,7 +97,7 @@ Public Class d2sfdc
     End Sub
 
 
-    Private Sub s2sfdc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub d2sfdc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim encryptionObjec As New Encryption64
         ' The agreement is shown only while the stored value is "No", which is also the default
         ' when no value exists.
