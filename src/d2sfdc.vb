@@ -207,7 +207,7 @@ Public Class d2sfdc
         ' retURL, so the user is not asked to log in again.
         launchURL = instanceURL & _
             "/secur/frontdoor.jsp?sid=" & _
-            globalSForce.SessionHeaderValue.sessionId.ToString & "&retURL=" & "/doc/documentdetail.jsp?id=" & objectID
+            globalSForce.SessionHeaderValue.sessionId & "&retURL=" & "/doc/documentdetail.jsp?id=" & objectID
         Process.Start(launchURL)
 
     End Sub
@@ -224,7 +224,7 @@ Public Class d2sfdc
         Dim retURL As String = "/doc/documentedit.jsp?retURL=%2Fdoc%2Fdocumentdetail.jsp%3Fid%3D" & objectID & "&id=" & objectID
         Dim launchURL As String = instanceURL & _
             "/secur/frontdoor.jsp?sid=" & _
-            globalSForce.SessionHeaderValue.sessionId.ToString & "&retURL=" & UrlEncode(retURL)
+            globalSForce.SessionHeaderValue.sessionId & "&retURL=" & UrlEncode(retURL)
 
         Process.Start(launchURL)
 
