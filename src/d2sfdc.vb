@@ -151,8 +151,7 @@ Public Class d2sfdc
                 GlobalProxySelection.Select = globalIWebProxy
             Catch ex As Exception
                 globalUseProxy = False
-                ' Style 16 shows the critical icon.
-                MsgBox("Error in Proxy settings - Proxy settings will be ignored", 16, "Proxy Error")
+                MsgBox("Error in Proxy settings - Proxy settings will be ignored", MsgBoxStyle.Critical, "Proxy Error")
             End Try
         End If
 
@@ -261,7 +260,7 @@ Public Class d2sfdc
             FindDocs()
             loginSound()
         Else
-            MsgBox("Error in login", 48, "Doc2Salesforce")
+            MsgBox("Error in login", MsgBoxStyle.Exclamation, "Doc2Salesforce")
             UiGroupBoxSearch.Enabled = False
             UiStatusBar1.Panels.Item("Status").Text = "Not Logged In"
         End If
@@ -278,7 +277,7 @@ Public Class d2sfdc
             SOQL2DataSet(globalDocDataSet, "Select Id, authorid,name,type,description,folderid,bodylength from document")
         Catch ex As Exception
             ' An expired session or a lost connection leaves the tree empty; a new login fills it.
-            MsgBox("Error reading documents", 64, "Doc2Salesforce")
+            MsgBox("Error reading documents", MsgBoxStyle.Information, "Doc2Salesforce")
             Exit Sub
         End Try
 
@@ -332,10 +331,9 @@ Public Class d2sfdc
     End Sub
 
     Private Sub UiButtonProxy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UiButtonProxy.Click
-        ' Style 1 is OK/Cancel, and a return of 1 means OK.
         If MsgBox("This will edit your Doc2Salesforce network settings" & vbCrLf & _
             "Only use this if you are using a proxy server to access the internet or need to adjust your salesforce.com API Endpoint" & vbCrLf & vbCrLf & _
-            "Continue?", 1, "Doc2Salesforce") = 1 Then
+            "Continue?", MsgBoxStyle.OkCancel, "Doc2Salesforce") = MsgBoxResult.Ok Then
 
             Dim setProxy As New ProxySetting
             setProxy.ShowDialog()
@@ -358,14 +356,14 @@ Public Class d2sfdc
 
     Private Sub TreeViewDocuments_NodeDragDrop(ByVal e As System.Windows.Forms.DragEventArgs, ByVal oNode As PureComponents.TreeView.Node) Handles TreeViewDocuments.NodeDragDrop
         If Not globalNewDocument Then
-            MsgBox("You're salesforce.com security level does not allow you to add documents", 64, "Document2Salesforce")
+            MsgBox("You're salesforce.com security level does not allow you to add documents", MsgBoxStyle.Information, "Document2Salesforce")
             Exit Sub
         End If
         Dim FileNames() As String
         Try
             FileNames = CType(e.Data.GetData("FileDrop", False), String())
         Catch ex As System.Exception
-            MsgBox("Unable to add that file", 64)
+            MsgBox("Unable to add that file", MsgBoxStyle.Information)
 
             Exit Sub
         End Try
@@ -382,7 +380,7 @@ Public Class d2sfdc
             ' message once per file.
             Select Case oNode.IndentLevel
                 Case 0
-                    MsgBox("You can not add a file to the root level", 64)
+                    MsgBox("You can not add a file to the root level", MsgBoxStyle.Information)
 
                 Case 1
                     Me.addDoc(oNode.Key, s, oNode)
@@ -411,7 +409,7 @@ Public Class d2sfdc
             pNode.ImageIndex = 7
             beepSound()
         Else
-            MsgBox("File: " & filePath & " Could not be loaded", 64, "Doc2Salesforce")
+            MsgBox("File: " & filePath & " Could not be loaded", MsgBoxStyle.Information, "Doc2Salesforce")
         End If
 
 
@@ -507,13 +505,13 @@ Public Class d2sfdc
                 base64ToFile(innerXML, D2SFileDialog.FileName)
                 beepSound()
             Else
-                MsgBox("File save cancelled by user", 64, "Document2Salesforce")
+                MsgBox("File save cancelled by user", MsgBoxStyle.Information, "Document2Salesforce")
 
             End If
 
 
         Catch ex As Exception
-            MsgBox("Error on file save", 64, "Document2Salesforce")
+            MsgBox("Error on file save", MsgBoxStyle.Information, "Document2Salesforce")
 
         End Try
 
