@@ -33,7 +33,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub J1_FirstStartShowsAgreementHelpAndNag_EveryFifthStartTheNag()
+    Public Sub FirstStartShowsAgreementHelpAndNag_EveryFifthStartTheNag()
         Try
             DeleteSetting("Doc2Salesforce")
         Catch ex As ArgumentException
@@ -53,7 +53,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J2_LoginReadsRightsAndLoadsTree_WrongPasswordDoesNot()
+    Public Sub LoginReadsRightsAndLoadsTree_WrongPasswordDoesNot()
         Dim main As d2sfdc = StartMain(org.Endpoint)
         LogIn(main, "wrong", "OK")
         Assert.Equal("Error in login", Answers.Said.Last)
@@ -70,7 +70,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_AutomaticLoginKeepsCredentialsEncryptedAndLogsInAtNextStart()
+    Public Sub AutomaticLoginKeepsCredentialsEncryptedAndLogsInAtNextStart()
         Dim main As d2sfdc = StartMain(org.Endpoint)
         main.UiCheckBoxSaveLogin.Checked = True
         LogIn(main, Org.Password)
@@ -86,7 +86,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J4_NetworkSettingsServeTheNextLoginAndTheNextStart()
+    Public Sub NetworkSettingsServeTheNextLoginAndTheNextStart()
         Dim main As d2sfdc = StartMain("")
         Using New Answers("OK", New Action(Of ProxySetting)(
             Sub(settings)
@@ -109,7 +109,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J5_TreeShowsDocumentFoldersWithDocumentsByName_FolderIconFollowsExpansion()
+    Public Sub TreeShowsDocumentFoldersWithDocumentsByName_FolderIconFollowsExpansion()
         StartMain(org.Endpoint).Close()
         Assert.True(New sForceDT().Login(Org.User, Org.Password))
         Dim folderID As String = NewFolder("Tree folder")
@@ -133,7 +133,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_RefreshRebuildsTreeFromServer_ExpiredSessionSaysSo()
+    Public Sub RefreshRebuildsTreeFromServer_ExpiredSessionSaysSo()
         Dim main As d2sfdc = LoggedIn()
         Dim documentID As String = NewDocument(NewFolder("Refresh folder"), "new.txt", "")
         Assert.Null(main.TreeViewDocuments.GetNodeByKey(documentID))
@@ -148,7 +148,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J7_DroppedFilesUploadIntoFolder_NotOnRoot_NotWithoutCreateRight()
+    Public Sub DroppedFilesUploadIntoFolder_NotOnRoot_NotWithoutCreateRight()
         Dim main As d2sfdc = LoggedIn()
         Dim folder As Node = OnScreen(main, NewFolder("Upload folder"))
         Dim file As String = Path.GetTempFileName()
@@ -173,7 +173,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J8_NewPublicFolderIsCreatedOnServerAndShown()
+    Public Sub NewPublicFolderIsCreatedOnServerAndShown()
         Dim main As d2sfdc = LoggedIn()
         Dim before As Integer = CType(main.TreeViewDocuments.Nodes(0), TreeNode).Nodes.Count
         Mouse(main.TreeViewDocuments.Nodes(0), "OnMouseDown", MouseButtons.Right, "New Public Folder")
@@ -185,7 +185,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J9_RenameAskedYesRenamesOnServer_NoPutsOldNameBack()
+    Public Sub RenameAskedYesRenamesOnServer_NoPutsOldNameBack()
         Dim main As d2sfdc = LoggedIn()
         Dim folder As Node = OnScreen(main, NewFolder("Old name"))
         Mouse(folder, "OnMouseDown", MouseButtons.Right, "Rename")
@@ -221,7 +221,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub J10_DoubleClickOpensDocumentPageSignedIn()
+    Public Sub DoubleClickOpensDocumentPageSignedIn()
         Dim main As d2sfdc = LoggedIn()
         Dim document As Node = DocumentOnScreen(main, "viewed.txt", "")
         Mouse(document, "OnMouseDoubleClick", MouseButtons.Left)
@@ -235,7 +235,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J11_EditDocumentOpensEditPageSignedIn()
+    Public Sub EditDocumentOpensEditPageSignedIn()
         Dim main As d2sfdc = LoggedIn()
         Dim document As Node = DocumentOnScreen(main, "edited.txt", "")
         Mouse(document, "OnMouseDown", MouseButtons.Right, "Edit Document")
@@ -246,7 +246,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J12_DeleteAnsweredYesDeletesOnServer_NoKeeps()
+    Public Sub DeleteAnsweredYesDeletesOnServer_NoKeeps()
         Dim main As d2sfdc = LoggedIn()
         Dim document As Node = DocumentOnScreen(main, "deleted.txt", "")
         Dim documentID As String = document.Key
@@ -259,7 +259,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J13_SaveLocalCopyWritesDocumentBytes_CancelSavesNothing()
+    Public Sub SaveLocalCopyWritesDocumentBytes_CancelSavesNothing()
         Dim main As d2sfdc = LoggedIn()
         Dim document As Node = DocumentOnScreen(main, "saved.bin", Convert.ToBase64String({0, 255, 7}))
         Dim target As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".bin")
@@ -278,7 +278,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J14_AboutAndAdPanelOpenTheirPages()
+    Public Sub AboutAndAdPanelOpenTheirPages()
         Dim main As d2sfdc = StartMain(org.Endpoint)
         main.UiButtonAbout.PerformClick()
         Assert.Equal("http://www.alvorix.com/doc2salesforce.htm", org.NextUrl())
